@@ -40,6 +40,8 @@ Public Class Form1
 
     Private WithEvents objApp As MapPoint.ApplicationClass
     Private WithEvents objMap As MapPoint.Map
+    'Matches of the last Find Location, in the order of cmbLocations
+    Private objFindResults As MapPoint.FindResults
     'Declare list for stations
     Private Shared StationList As New ArrayList
     'Track the current station
@@ -238,6 +240,126 @@ Public Class Form1
 #End Region
 
 #Region " EVENT HANDLERS "
+    Private Sub btnFindLocation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Trace.WriteLineIf(objTraceSwitch.TraceInfo, "btnFindLocation_Click")
+        Dim intI As Integer
+
+        Try
+            Me.cmbLocations.Items.Clear()
+            Me.cmbLocations.Text = ""
+            objFindResults = objMap.FindResults(Me.txtLocation.Text)
+            For intI = 1 To objFindResults.Count
+                Me.cmbLocations.Items.Add(objFindResults.Item(intI).Name)
+            Next
+            If objFindResults.Count > 0 Then
+                Me.cmbLocations.SelectedIndex = 0
+                Me.StatusBarPanel1.Text = objFindResults.Count & " location(s) found"
+            Else
+                Me.StatusBarPanel1.Text = "No location found for '" & Me.txtLocation.Text & "'"
+            End If
+        Catch objException As Exception
+            Trace.WriteLineIf(objTraceSwitch.TraceError, objException.ToString)
+            MsgBox(objException.ToString, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Unexpected Exception")
+        End Try
+    End Sub
+
+    Private Sub btnStnOrdering_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Trace.WriteLineIf(objTraceSwitch.TraceInfo, "btnStnOrdering_Click")
+        Dim objSpeeds As Speeds
+        Dim objRoute As MapPoint.Route
+        Dim objLocation As MapPoint.Location
+        Dim objStation As MapPoint.FindResults
+        Dim objDirection As MapPoint.Direction
+        Dim objResult As StationResults
+        Dim strStation As String
+        Dim strTime As String
+        Dim strDistance As String
+        Dim strSortBy As String
+        Dim sbText As New System.Text.StringBuilder
+
+        If objFindResults Is Nothing OrElse Me.cmbLocations.SelectedIndex < 0 Then
+            Me.StatusBarPanel1.Text = "Find and select a location first"
+            Exit Sub
+        End If
+
+        Try
+            Me.Cursor = Cursors.WaitCursor
+            stopFlag = False
+            objLocation = objFindResults.Item(Me.cmbLocations.SelectedIndex + 1)
+
+            'Route with the speeds set in Options
+            With objSpeeds
+                .Interstate = objOptions.InterstateSpeed
+                .LimitedHighway = objOptions.LimitedHighwaySpeed
+                .OtherHighway = objOptions.OtherHighwaySpeed
+                .Arterial = objOptions.ArterialSpeed
+                .Street = objOptions.StreetSpeed
+            End With
+            objRoute = objMap.ActiveRoute
+            With objRoute.DriverProfile
+                .Speed(MapPoint.GeoRoadType.geoRoadInterstate) = objSpeeds.Interstate
+                .Speed(MapPoint.GeoRoadType.geoRoadLimitedAccess) = objSpeeds.LimitedHighway
+                .Speed(MapPoint.GeoRoadType.geoRoadOtherHighway) = objSpeeds.OtherHighway
+                .Speed(MapPoint.GeoRoadType.geoRoadArterial) = objSpeeds.Arterial
+                .Speed(MapPoint.GeoRoadType.geoRoadStreet) = objSpeeds.Street
+            End With
+
+            'Route each station to the location
+            StationList.Clear()
+            For Each strStation In Stations.AllKeys
+                If stopFlag Then Exit For
+                strCurStation = strStation
+                Me.StatusBarPanel1.Text = "Routing " & strCurStation
+                objStation = objMap.FindResults(Stations(strCurStation))
+                If objStation.Count = 0 Then
+                    Trace.WriteLineIf(objTraceSwitch.TraceWarning, "Station address not found: " & strCurStation)
+                    Continue For
+                End If
+                objRoute.Clear()
+                objRoute.Waypoints.Add(objStation.Item(1), strCurStation)
+                objRoute.Waypoints.Add(objLocation, objLocation.Name)
+                objRoute.Calculate()
+
+                objResult = New StationResults
+                objResult.Station = strCurStation
+                objResult.Distance = objRoute.Distance
+                objResult.Time = objRoute.DrivingTime
+                objResult.Route = ""
+                For Each objDirection In objRoute.Directions
+                    objResult.Route &= objDirection.Instruction & vbCrLf
+                Next
+                objResult.Location = objLocation.Name
+                StationList.Add(objResult)
+            Next
+
+            Select Case objOptions.SortOption
+                Case clsOptions.SortOptions.SortByDistance
+                    strSortBy = "Distance"
+                Case clsOptions.SortOptions.SortByStation
+                    strSortBy = "Station"
+                Case Else
+                    strSortBy = "Time"
+            End Select
+            SortObjectCol(StationList, 0, StationList.Count - 1, strSortBy)
+
+            'Show the ordering in the grid and as text
+            Me.dsStationOrdering.Clear()
+            For Each objResult In StationList
+                strTime = CStr(Math.Round(objResult.Time * 24 * 60)) & " min"
+                strDistance = Format(objResult.Distance, "0.0") & " miles"
+                Me.dtStationOrdering.Rows.Add(objResult.Station, strTime, strDistance, objResult.Route, objResult.Location)
+                sbText.Append(objResult.Station.PadRight(StnPadLen) & strTime.PadRight(TimePadLen) & strDistance & vbCrLf)
+            Next
+            Me.txtStnOrdering.Text = sbText.ToString
+            Me.StatusBarPanel1.Text = "Station ordering to " & objLocation.Name
+        Catch objException As Exception
+            Trace.WriteLineIf(objTraceSwitch.TraceError, objException.ToString)
+            MsgBox(objException.ToString, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Unexpected Exception")
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
+    End Sub
+
     Private Sub btnCopyToClipboard_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCopyToClipboard.Click
         Trace.WriteLineIf(objTraceSwitch.TraceInfo, "btnCopyToClipboard")
         'copy the station ordering to the clipboard
