@@ -4,7 +4,8 @@ set -uo pipefail
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
 set -e
-for project in 001_ComponentSpaceTraceListeners/tests/Tests.csproj 001_ComponentSpaceTraceListeners/example/Example.csproj; do
+for project in 001_ComponentSpaceTraceListeners/tests/Tests.csproj 001_ComponentSpaceTraceListeners/example/Example.csproj \
+    002_StationOrderingAssistant/tests/StationOrderingAssistant.Tests.vbproj; do
   dotnet build -nologo -v q "$project"
 done
 set +e
@@ -26,5 +27,10 @@ trap stop_hosts EXIT
 sleep 1
 
 failed=0
-(cd 001_ComponentSpaceTraceListeners/tests/bin/Debug/net48 && mono "$runner" Tests.dll) || failed=1
+results="$(mktemp)"
+(cd 001_ComponentSpaceTraceListeners/tests/bin/Debug/net48 && mono "$runner" Tests.dll) | tee -a "$results" || failed=1
+# The forms need a display; the program's settings go to Mono's registry under a scratch HOME.
+(cd 002_StationOrderingAssistant/tests/bin/Debug/net48 && HOME="$(mktemp -d)" xvfb-run -a mono "$runner" StationOrderingAssistant.Tests.dll -parallel none) | tee -a "$results" || failed=1
+sed -n 's/.*Total: \([0-9]*\), Errors: \([0-9]*\), Failed: \([0-9]*\).*/\1 \2 \3/p' "$results" |
+  awk '{ total += $1; bad += $2 + $3 } END { print total - bad " passed, " bad " failed" }'
 exit $failed

@@ -1,5 +1,5 @@
 ' Plain stand-in for the mapping program's object model (the program itself can't be had here).
-' Finding looks a name up, case-insensitively, in the small gazetteer file beside this assembly;
+' Finding looks a name up, case-insensitively, in the small gazetteer file beside the program;
 ' a route's distance is the great-circle distance along its waypoints and its driving time that
 ' distance at the mean of the driver profile's five road speeds.
 Imports System.IO
@@ -29,7 +29,7 @@ Public Class Map
         Dim matches As New List(Of Location)
         Dim text As String = Trim(Name)
         If text <> "" Then
-            Dim gazetteer As String = Path.Combine(Path.GetDirectoryName(GetType(Map).Assembly.Location), "gazetteer.txt")
+            Dim gazetteer As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "gazetteer.txt")
             For Each line As String In File.ReadAllLines(gazetteer)
                 Dim fields() As String = line.Split("|"c)
                 If fields.Length = 3 AndAlso fields(0).IndexOf(text, StringComparison.OrdinalIgnoreCase) >= 0 Then
