@@ -15,6 +15,7 @@ started_rabbit=""
 if ! rabbitmqctl -q status >/dev/null 2>&1; then
   rabbitmq-server -detached && started_rabbit=yes
 fi
+for _ in $(seq 60); do rabbitmqctl -q ping >/dev/null 2>&1 && break; sleep 1; done
 rabbitmqctl -q await_startup
 export SMTP_LOG="$(mktemp)"
 python3 -u -m smtpd -n -c DebuggingServer 127.0.0.1:25 >"$SMTP_LOG" 2>&1 &
