@@ -152,9 +152,10 @@ Public Class Form1
                 MsgBox("Unable to locate any Station Ordering Set Files, possible incomplete installation.", MsgBoxStyle.Critical)
                 End
             End If
-            Do While strFilename(intI) IsNot Nothing
+            Do While strFilename(intI) <> ""
                 Me.cmbStnLocations.Items.Add(strFilename(intI).Replace(".bin", ""))
                 intI += 1S
+                If intI > UBound(strFilename) Then ReDim Preserve strFilename(intI)
                 strFilename(intI) = Dir()
             Loop
             cmbStnLocations.SelectedIndex = 0
@@ -411,11 +412,13 @@ Public Class Form1
 
         Try
             bf = New BinaryFormatter
+            bf.Binder = New StationSetBinder
             s = File.Open(cmbStnLocations.SelectedItem & ".bin", FileMode.Open, FileAccess.Read)
             Stations = DirectCast(bf.Deserialize(s), Specialized.NameValueCollection)
             s.Close()
 
         Catch objException As Exception
+            If Not s Is Nothing Then s.Close()
             Trace.WriteLineIf(objTraceSwitch.TraceError, objException.ToString)
             MsgBox(objException.ToString, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Unexpected Exception during Deserialize")
             Me.Close()
@@ -448,6 +451,7 @@ Public Class Form1
 
         If Not frmRoute Is Nothing Then
             frmRoute.Visible = False
+            frmRoute.Dispose()
             frmRoute = Nothing
         End If
 

@@ -7,10 +7,18 @@ Public Class StationEditor
 
     Private Sub StationEditor_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim foo As New BinaryFormatter
-        Dim xt As Stream = File.Open("C:\testsoap.xml", FileMode.Open, FileAccess.Read)
-        Dim bar As NameValueCollection = CType(foo.Deserialize(xt), NameValueCollection)
-
-        xt.Close()
+        foo.Binder = New StationSetBinder
+        Try
+            Dim xt As Stream = File.Open("C:\testsoap.xml", FileMode.Open, FileAccess.Read)
+            Try
+                Dim bar As NameValueCollection = CType(foo.Deserialize(xt), NameValueCollection)
+            Finally
+                xt.Close()
+            End Try
+        Catch objException As Exception
+            'A missing or unreadable test file leaves the editor empty instead of stopping it from opening
+            Trace.WriteLine(objException.ToString)
+        End Try
 
     End Sub
 End Class

@@ -53,6 +53,26 @@ Public Class Form1Tests
         Finally
             form.Close()
         End Try
+
+        ' More sets than the list's first 26 slots are all listed.
+        Dim folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        For i As Integer = 1 To 27
+            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Coastside Stations.bin"), Path.Combine(folder, "Set " & i & ".bin"))
+        Next
+        Environment.CurrentDirectory = folder
+        form = New Form1
+        form.Show()
+        Assert.Equal(27, form.cmbStnLocations.Items.Count)
+        form.Close()
+    End Sub
+
+    <Fact>
+    Public Sub StationEditorOpensWithoutItsTestFile()
+        Dim editor As New StationEditor
+        editor.Show()
+        Assert.True(editor.Visible)
+        editor.Close()
     End Sub
 
     <Fact>
