@@ -356,7 +356,8 @@ namespace ComponentSpace.TraceListeners
         {
 	        if (disposing)
 	        {
-                CloseStreamWriter();
+                // Closes under the lock and marks the listener closed, as Close does.
+                Close();
             }
 	    }
 

@@ -53,10 +53,11 @@ namespace ComponentSpace.TraceListeners
                 // never throws into the caller.
                 try
                 {
-                    WebClient webClient = new WebClient();
-
-                    // Post the trace message.
-                    webClient.UploadData(requestUrl, Encoding.UTF8.GetBytes(message));
+                    using (WebClient webClient = new WebClient())
+                    {
+                        // Post the trace message.
+                        webClient.UploadData(requestUrl, Encoding.UTF8.GetBytes(message));
+                    }
                 }
                 catch (Exception)
                 {

@@ -49,9 +49,10 @@ namespace ComponentSpace.TraceListeners
             {
                 // A new queue object is created per message, so a changed QueueName takes effect
                 // on the next write.
-                MessageQueue messageQueue = new MessageQueue(queueName);
-
-                messageQueue.Send(message);
+                using (MessageQueue messageQueue = new MessageQueue(queueName))
+                {
+                    messageQueue.Send(message);
+                }
             }
         }
 
