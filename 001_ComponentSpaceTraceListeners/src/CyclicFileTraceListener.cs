@@ -307,7 +307,7 @@ namespace ComponentSpace.TraceListeners
         {
             if (includeNewLine)
             {
-                return System.Environment.NewLine;
+                return Environment.NewLine;
             }
             else
             {

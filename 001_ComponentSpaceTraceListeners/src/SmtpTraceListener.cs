@@ -91,7 +91,7 @@ namespace ComponentSpace.TraceListeners
 				// server at the same time.
 				lock (this)
 				{
-					return System.Web.Mail.SmtpMail.SmtpServer;
+					return SmtpMail.SmtpServer;
 				}
 			}
 
@@ -99,7 +99,7 @@ namespace ComponentSpace.TraceListeners
 			{
 				lock (this)
 				{
-					System.Web.Mail.SmtpMail.SmtpServer = value;
+					SmtpMail.SmtpServer = value;
 				}
 			}
 		}

@@ -18,15 +18,15 @@ namespace ComponentSpace.TraceListeners
             // empty value between quotes gives an empty string, not the default.
             parseStringStringBuilder.AppendFormat(@"(?<={0}=['""])[^'""]*", name);
 
-            Regex intValueRegex = new Regex(parseStringStringBuilder.ToString(), RegexOptions.IgnoreCase);
-            Match intValueMatch = intValueRegex.Match(initializeData);
+            Regex valueRegex = new Regex(parseStringStringBuilder.ToString(), RegexOptions.IgnoreCase);
+            Match valueMatch = valueRegex.Match(initializeData);
 
-            if (!intValueMatch.Success)
+            if (!valueMatch.Success)
             {
                 return defaultValue;
             }
 
-            return intValueMatch.Value;
+            return valueMatch.Value;
         }
 
         /// <summary>
@@ -42,12 +42,12 @@ namespace ComponentSpace.TraceListeners
             // "xmaxFileSize=" would also match.
             parseLongStringBuilder.AppendFormat(@"(?<={0}=)\d*", name);
 
-            Regex intValueRegex = new Regex(parseLongStringBuilder.ToString(), RegexOptions.IgnoreCase);
-            Match intValueMatch = intValueRegex.Match(initializeData);
+            Regex valueRegex = new Regex(parseLongStringBuilder.ToString(), RegexOptions.IgnoreCase);
+            Match valueMatch = valueRegex.Match(initializeData);
 
-            if (intValueMatch.Success)
+            if (valueMatch.Success)
             {
-                return Int64.Parse(intValueMatch.Value);
+                return Int64.Parse(valueMatch.Value);
             }
             else
             {
@@ -63,12 +63,12 @@ namespace ComponentSpace.TraceListeners
             // value, makes Boolean.Parse throw FormatException.
             parseBooleanStringBuilder.AppendFormat(@"(?<={0}=)\w*", name);
 
-            Regex intValueRegex = new Regex(parseBooleanStringBuilder.ToString(), RegexOptions.IgnoreCase);
-            Match intValueMatch = intValueRegex.Match(initializeData);
+            Regex valueRegex = new Regex(parseBooleanStringBuilder.ToString(), RegexOptions.IgnoreCase);
+            Match valueMatch = valueRegex.Match(initializeData);
 
-            if (intValueMatch.Success)
+            if (valueMatch.Success)
             {
-                return Boolean.Parse(intValueMatch.Value);
+                return Boolean.Parse(valueMatch.Value);
             }
             else
             {
