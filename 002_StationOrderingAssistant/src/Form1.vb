@@ -393,7 +393,7 @@ Public Class Form1
         frmNew.ShowDialog()
     End Sub
 
-    Private Sub mnuAbout_Cick(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuAbout.Click
+    Private Sub mnuAbout_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuAbout.Click
         Dim frmNew As New frmAbout()
         frmNew.ShowDialog()
     End Sub
@@ -426,7 +426,7 @@ Public Class Form1
 
     End Sub
 
-    Private Sub mnuNormal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuText.Click
+    Private Sub mnuText_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuText.Click
         'Normal which is a text view
         Me.txtStnOrdering.Visible = True
         Me.FlexGrid.Visible = False
@@ -444,10 +444,10 @@ Public Class Form1
 
     Private Sub FlexGrid_CellButtonClick(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles FlexGrid.CellButtonClick
         Dim strPrompt As String
-        Dim strLocation As String
+        Dim strRoute As String
 
         strPrompt = dsStationOrdering.Tables(0).Rows(e.Row - 1)(0) & " to " & dsStationOrdering.Tables(0).Rows(e.Row - 1)(4)
-        strLocation = CStr(dsStationOrdering.Tables(0).Rows(e.Row - 1)(3))
+        strRoute = CStr(dsStationOrdering.Tables(0).Rows(e.Row - 1)(3))
 
         If Not frmRoute Is Nothing Then
             frmRoute.Visible = False
@@ -455,7 +455,7 @@ Public Class Form1
             frmRoute = Nothing
         End If
 
-        frmRoute = New frmRoute(strPrompt, strLocation)
+        frmRoute = New frmRoute(strPrompt, strRoute)
         frmRoute.Visible = True
 
     End Sub

@@ -6,14 +6,14 @@ Public Class StationEditor
     Inherits System.Windows.Forms.Form
 
     Private Sub StationEditor_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim foo As New BinaryFormatter
-        foo.Binder = New StationSetBinder
+        Dim bf As New BinaryFormatter
+        bf.Binder = New StationSetBinder
         Try
-            Dim xt As Stream = File.Open("C:\testsoap.xml", FileMode.Open, FileAccess.Read)
+            Dim s As Stream = File.Open("C:\testsoap.xml", FileMode.Open, FileAccess.Read)
             Try
-                Dim bar As NameValueCollection = CType(foo.Deserialize(xt), NameValueCollection)
+                Dim stations As NameValueCollection = CType(bf.Deserialize(s), NameValueCollection)
             Finally
-                xt.Close()
+                s.Close()
             End Try
         Catch objException As Exception
             'A missing or unreadable test file leaves the editor empty instead of stopping it from opening

@@ -17,7 +17,7 @@ Public Class clsOptions
         Set(ByVal Value As SortOptions)
             ' Written as its numeric text, e.g. SortByStation is stored as "3", so the getter's
             ' CShort reads it back.
-            SaveSetting("Station Ordering Assistant", "Options", "SortOption", CStr(CInt(CShort(Value))))
+            SaveSetting("Station Ordering Assistant", "Options", "SortOption", CStr(Value))
         End Set
     End Property
 
